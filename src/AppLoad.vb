@@ -182,7 +182,7 @@ Public Class AppLoad
                     tx = AcDoc.Database.TransactionManager.StartTransaction()
 
                     Dim View1 As New ViewTableRecord
-                    View1.CenterPoint = New Point2d(PCObj.Location.X, PCObj.Location.Z)
+                    View1.CenterPoint = New Point2d(PCObj.Location.X, PCObj.Location.Y)
                     Dim extMaxMin As Extents3d = PCObj.GeometricExtents()
                     Dim minPoint As New Point2d(extMaxMin.MinPoint.X, extMaxMin.MinPoint.Y)
                     Dim maxPoint As New Point2d(extMaxMin.MaxPoint.X, extMaxMin.MaxPoint.Y)

@@ -135,6 +135,7 @@ Public Class UC_PointCloudControl
     End Sub
 
     Private Sub LayerName_TextChanged(sender As Object, e As EventArgs) Handles TXT_PointCloud_LayerName.TextChanged, TXT_CameraLayername.TextChanged
+        If pIsInitializing Then Return
         Dim vString As String = DirectCast(sender, TextBox).Text
         ' A name with a disallowed character is reported and not stored. Valid names are saved on
         ' every keystroke.
@@ -170,7 +171,7 @@ Public Class UC_PointCloudControl
             ' If the layer is not created and lineweight display was already on, vSuccess stays
             ' False. The transaction is then disposed without Commit and nothing changes.
             Dim vLineWeight As Integer = LineWeight * CamFrameReserve
-            Dim vLayerID As ObjectId = TORTERIOAcadConn.TORTERIOAcTools.createLayer(vTrAct, actDoc.Database, vLayerName, 7, vColor, 0, "", True, True, 0)
+            Dim vLayerID As ObjectId = TORTERIOAcadConn.TORTERIOAcTools.createLayer(vTrAct, actDoc.Database, vLayerName, 7, vColor, vLineWeight, "", True, True, 0)
             If (vLayerID.IsValid) Then
                 actDoc.Database.Clayer = vLayerID
                 vSuccess = True
@@ -267,7 +268,7 @@ Public Class UC_PointCloudControl
         updateCameraView2(False, True, False)
     End Sub
 
-    Private Sub ScrollBar_CropCoords_Scroll(sender As Object, e As ScrollEventArgs) Handles ScrollBar_CropZMin.Scroll, ScrollBar_CropZDelta.Scroll
+    Private Sub ScrollBar_CropCoords_Scroll(sender As Object, e As ScrollEventArgs) Handles ScrollBar_CropZMin.Scroll, ScrollBar_CropZDelta.Scroll, ScrollBar_CropXMin.Scroll, ScrollBar_CropXMax.Scroll, ScrollBar_CropYMin.Scroll, ScrollBar_CropYMax.Scroll
         Dim vScrollbar As ScrollBar = DirectCast(sender, ScrollBar)
         vScrollbar.Tag = vScrollbar.Value / ScrollbarAccuracy
         updatePointCloudCrop(False, True)

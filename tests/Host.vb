@@ -17,24 +17,76 @@ Public Module Host
         Return t
     End Function
 
-    ''' <summary>Runs the test on the UI thread, in a new drawing, and rethrows what it throws.</summary>
+    ''' <summary>The texts of the message boxes the test opened, each closed by a timer.</summary>
+    Public ReadOnly Messages As New List(Of String)
+    ''' <summary>The file name a file dialog gets before Open.</summary>
+    Public FileToChoose As String
+
+    ''' <summary>
+    ''' Runs the test on the UI thread, in a new drawing, and rethrows what it throws. A timer closes
+    ''' each modal dialog: a message box is closed and its text kept in Messages, a file dialog gets
+    ''' FileToChoose and Open.
+    ''' </summary>
     Public Sub OnUi(test As Action)
         Dim failure As Exception = Nothing
         Using done As New ManualResetEventSlim
             Jobs.Add(Sub()
-                         Try
-                             Core.Application.DocumentManager.Add("acad.dwt")
-                             test()
-                         Catch ex As Exception
-                             failure = ex
-                         Finally
-                             done.Set()
-                         End Try
+                         Using timer As New System.Windows.Forms.Timer With {.Interval = 100}
+                             Try
+                                 Messages.Clear()
+                                 AddHandler timer.Tick, AddressOf CloseDialogs
+                                 timer.Start()
+                                 Core.Application.DocumentManager.Add("acad.dwt")
+                                 test()
+                                 Idle()
+                             Catch ex As Exception
+                                 failure = ex
+                             Finally
+                                 done.Set()
+                             End Try
+                         End Using
                      End Sub)
-            done.Wait()
+            Assert.True(done.Wait(TimeSpan.FromMinutes(2)), "the test did not end")
         End Using
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
+
+    ''' <summary>Lets the host go idle once, as it does after each user action.</summary>
+    Public Sub Idle()
+        Using context As New ApplicationContext, timer As New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler timer.Tick, Sub() context.ExitThread()
+            timer.Start()
+            Application.Run(context)
+        End Using
+    End Sub
+
+    Private Sub CloseDialogs(sender As Object, e As EventArgs)
+        For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+            Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)
+            If text IsNot Nothing Then
+                Messages.Add(text)
+                f.Close()
+            Else
+                Dim all = AllControls(f)
+                all.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileToChoose
+                all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+            End If
+        Next
+    End Sub
+
+    Private Function AllControls(c As Control) As List(Of Control)
+        Dim all As New List(Of Control) From {c}
+        For Each child As Control In c.Controls
+            all.AddRange(AllControls(child))
+        Next
+        Return all
+    End Function
+
+    Friend ReadOnly Property Settings As TORTERIO.TelreNia.My.MySettings
+        Get
+            Return TORTERIO.TelreNia.My.MySettings.Default
+        End Get
+    End Property
 
     Public ReadOnly Property Doc As Document
         Get
@@ -99,37 +151,24 @@ Public Module Host
         Return Open(Of PointCloudEx)(p.PCObjectIDs(0))
     End Function
 
-    ''' <summary>
-    ''' Runs the action; a timer closes each modal dialog it opens: a message box is closed and its
-    ''' text kept, a file dialog gets the file name and Open.
-    ''' </summary>
-    Public Function Dialogs(action As Action, Optional fileName As String = Nothing) As List(Of String)
-        Dim texts As New List(Of String)
-        Using timer As New System.Windows.Forms.Timer With {.Interval = 100}
-            AddHandler timer.Tick, Sub()
-                                       For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
-                                           Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)
-                                           If text IsNot Nothing Then
-                                               texts.Add(text)
-                                               f.Close()
-                                           Else
-                                               Dim all = AllControls(f)
-                                               all.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
-                                               all.OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
-                                           End If
-                                       Next
-                                   End Sub
-            timer.Start()
-            action()
-        End Using
-        Return texts
+    ''' <summary>The cloud's three crop boundaries as X min, X max, Y min, Y max, Z min, Z max.</summary>
+    Public Function Box(pc As PointCloudEx) As Double()
+        Dim x = pc.CroppingBoundaries(0).Vertices, y = pc.CroppingBoundaries(1).Vertices, z = pc.CroppingBoundaries(2).Vertices
+        Return {x(0).X, x(1).X, y(0).Y, y(2).Y, z(0).Z, z(2).Z}
     End Function
 
-    Private Function AllControls(c As Control) As List(Of Control)
-        Dim all As New List(Of Control) From {c}
-        For Each child As Control In c.Controls
-            all.AddRange(AllControls(child))
-        Next
-        Return all
+    ''' <summary>A block reference inserted at the command line at "x,y,z", turned by degrees.</summary>
+    Public Function Block(point As String, degrees As Integer) As BlockReference
+        Dim appended As BlockReference = Nothing
+        AddHandler Doc.Database.ObjectAppended, Sub(s, e) appended = TryCast(e.DBObject, BlockReference)
+        Answer(point)
+        Doc.SendStringToExecute("_-INSERT" & vbCr & "Camera.dwg" & vbCr & "_ROT" & vbCr & degrees & vbCr, False, False, True)
+        Return appended
     End Function
+
+    ''' <summary>PC - CAMERA, SEL with the block's handle typed at the prompt.</summary>
+    Public Sub SelectCamera(p As UC_PointCloudControl, br As BlockReference)
+        Answer(Hex(br.Handle.Value))
+        p.CMD_CameraBlock_Select.PerformClick()
+    End Sub
 End Module

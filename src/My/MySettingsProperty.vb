@@ -13,3 +13,21 @@ Namespace My
         End Property
     End Module
 End Namespace
+
+Namespace My
+
+    Partial Friend NotInheritable Class MySettings
+
+        ''' <summary>
+        ''' Mono writes a setting that still holds its default as an empty value, which reads back
+        ''' as an empty colour or fails as a number. Each setting is set to its own value first, so
+        ''' that every value is written as it is.
+        ''' </summary>
+        Protected Overrides Sub OnSettingsSaving(sender As Object, e As Global.System.ComponentModel.CancelEventArgs)
+            For Each vProperty As Global.System.Configuration.SettingsProperty In Properties
+                Me(vProperty.Name) = Me(vProperty.Name)
+            Next
+            MyBase.OnSettingsSaving(sender, e)
+        End Sub
+    End Class
+End Namespace

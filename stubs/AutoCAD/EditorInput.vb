@@ -94,17 +94,29 @@ Namespace Autodesk.AutoCAD.EditorInput
             pDoc = doc
         End Sub
 
-        ''' <summary>Raised when the host goes idle (Windows Forms' Application.Idle).</summary>
+        Private ReadOnly pQuiescentHandlers As New List(Of EventHandler)
+
+        ''' <summary>Raised when the host goes idle (Windows Forms' Application.Idle) while this
+        ''' editor's drawing is the active one.</summary>
         Public Custom Event EnteringQuiescentState As EventHandler
             AddHandler(value As EventHandler)
-                AddHandler System.Windows.Forms.Application.Idle, value
+                If pQuiescentHandlers.Count = 0 Then AddHandler System.Windows.Forms.Application.Idle, AddressOf OnIdle
+                pQuiescentHandlers.Add(value)
             End AddHandler
             RemoveHandler(value As EventHandler)
-                RemoveHandler System.Windows.Forms.Application.Idle, value
+                pQuiescentHandlers.Remove(value)
+                If pQuiescentHandlers.Count = 0 Then RemoveHandler System.Windows.Forms.Application.Idle, AddressOf OnIdle
             End RemoveHandler
             RaiseEvent(sender As Object, e As EventArgs)
+                For Each h In pQuiescentHandlers.ToList
+                    h(sender, e)
+                Next
             End RaiseEvent
         End Event
+
+        Private Sub OnIdle(sender As Object, e As EventArgs)
+            If Core.Application.DocumentManager.MdiActiveDocument Is pDoc Then RaiseEvent EnteringQuiescentState(Me, e)
+        End Sub
 
         Public Sub WriteMessage(message As String)
             Console.Write(message)
