@@ -726,6 +726,7 @@ Public Class UC_PointCloudControl
         Dim pointCloudHandles As List(Of Handle) = New List(Of Handle)
 
         PCObjectIDs = New ObjectIdCollection
+        TXT_PointCloudID.Text = ""
 
         For Each PC As PointCloudEx In PntClds
             TXT_PointCloudID.Text &= Hex(PC.Handle.Value) & ";"

@@ -163,6 +163,7 @@ Public Module Host
         AddHandler Doc.Database.ObjectAppended, Sub(s, e) appended = TryCast(e.DBObject, BlockReference)
         Answer(point)
         Doc.SendStringToExecute("_-INSERT" & vbCr & "Camera.dwg" & vbCr & "_ROT" & vbCr & degrees & vbCr, False, False, True)
+        Idle()
         Return appended
     End Function
 

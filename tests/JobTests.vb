@@ -73,6 +73,7 @@ Public Class JobTests
                  p.TXT_PointCloud_LayerName.Text = "PC_LAYER"
                  Settings.PC_PointCloudLayerColor = Color.Teal
                  Settings.PC_PointCloudLayerLineweight = 0.5
+                 InsertCloud(p, CloudFile("0 0 0"))
                  Dim pc = InsertCloud(p, CloudFile("10.4 20 0", "250.7 60 12", "30 40 5"))
                  Assert.Equal(Hex(pc.Handle.Value), p.TXT_PointCloudID.Text)
                  Assert.Equal({"10.4", "250.7", "20", "60", "", "12"}, {p.TXT_PCcrop_Xmin.Text, p.TXT_PCcrop_Xmax.Text, p.TXT_PCcrop_Ymin.Text, p.TXT_PCcrop_Ymax.Text, p.TXT_PCcrop_Zmin.Text, p.TXT_PCcrop_Zdelta.Text})
@@ -165,6 +166,7 @@ Public Class JobTests
                  p.TXT_CameraBlockName.Text = "Symbols\TelreNia\TORTERIO_Camera.dwg"
                  Answer("10,20,1.5")
                  p.CMD_CameraBlock_Insert.PerformClick()
+                 Idle()
                  Dim layer = Open(Of LayerTableRecord)(Doc.Database.Clayer)
                  Assert.Equal("CAM_LAYER", layer.Name)
                  Assert.Equal(Color.Olive.ToArgb, layer.Color.ColorValue.ToArgb)
@@ -246,7 +248,7 @@ Public Class JobTests
         OnUi(Sub()
                  Dim box = LoadPanel().TXT_PCcrop_Xmin
                  box.Text = ""
-                 Assert.Equal({True, True, True, False}, {Accepts(box, "7"c), Accepts(box, "-"c), Accepts(box, ChrW(8)), Accepts(box, "a"c)})
+                 Assert.Equal({True, True, True, True, False}, {Accepts(box, "7"c), Accepts(box, "-"c), Accepts(box, "."c), Accepts(box, ChrW(8)), Accepts(box, "a"c)})
                  box.Text = "-1.5"
                  box.SelectionStart = 4
                  Assert.Equal({False, False, True}, {Accepts(box, "-"c), Accepts(box, "."c), Accepts(box, "0"c)})
@@ -273,6 +275,7 @@ Public Class JobTests
                  p.TXT_PCDrawFunctions_PolylineLayer.Text = "KANTE "
                  Dim commands = CommandLine()
                  p.CMD_PCDrawFunctions_Polyline.PerformClick()
+                 Idle()
                  Assert.Equal("_-LAYER _MAKE KANTE_LINE" & vbLf & "_COLOR 30 " & vbLf & "_LWEIGHT 0.35 " & vbLf & vbLf & "_LWDISPLAY 1" & vbLf & "_PLINE" & vbLf, commands.ToString)
              End Sub)
     End Sub
@@ -286,6 +289,7 @@ Public Class JobTests
                  Dim commands = CommandLine()
                  Answer("4,5,0")
                  p.CMD_PCDrawFunctions_Block.PerformClick()
+                 Idle()
                  Assert.Equal("TORTERIO_VmPkt", symbol.Name)
                  Assert.Equal(New Point3d(4, 5, 0), symbol.Position)
                  Assert.Matches("ATTDIA\n0\nATTREQ\n0\n_-INSERT\nC:/WORK/.*/TORTERIO_VmPkt.dwg\n_SCALE\n1\n_ROT\n0\n\nSpecify insertion point: ATTDIA\n1\nATTREQ\n1\n$", commands.ToString)

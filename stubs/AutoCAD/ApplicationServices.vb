@@ -48,14 +48,28 @@ Namespace Autodesk.AutoCAD.ApplicationServices
             If Core.Application.DocumentManager.MdiActiveDocument Is Me Then Core.Application.DocumentManager.MdiActiveDocument = Nothing
         End Sub
 
+        Private ReadOnly pQueued As New Queue(Of String)
+
         ''' <summary>
-        ''' The command line: echoes the string, then runs its command at once. INSERT / -INSERT
-        ''' appends a block reference named by the file's base name at a point answered on the
-        ''' command line; a system variable's name followed by a value sets it; other commands
-        ''' are only echoed. Each command then raises CommandEnded, or CommandCancelled where its
-        ''' input was cancelled.
+        ''' The command line: the string is queued and runs when the host goes idle, after the
+        ''' caller has returned. It is echoed, then INSERT / -INSERT appends a block reference named
+        ''' by the file's base name at a point answered on the command line; a system variable's
+        ''' name followed by a value sets it; other commands are only echoed. Each command then
+        ''' raises CommandEnded, or CommandCancelled where its input was cancelled.
         ''' </summary>
         Public Sub SendStringToExecute(command As String, activate As Boolean, wrapUpInactiveDoc As Boolean, echoCommand As Boolean)
+            pQueued.Enqueue(command)
+            If pQueued.Count = 1 Then AddHandler System.Windows.Forms.Application.Idle, AddressOf RunQueued
+        End Sub
+
+        Private Sub RunQueued(sender As Object, e As EventArgs)
+            RemoveHandler System.Windows.Forms.Application.Idle, AddressOf RunQueued
+            Do While pQueued.Count > 0
+                Execute(pQueued.Dequeue)
+            Loop
+        End Sub
+
+        Private Sub Execute(command As String)
             Console.Write(command.Replace(vbCr, vbLf))
             Dim lines = command.Split(vbCr(0))
             Dim words = lines(0).Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
