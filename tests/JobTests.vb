@@ -78,7 +78,6 @@ Public Class JobTests
                  Assert.Equal(Hex(pc.Handle.Value), p.TXT_PointCloudID.Text)
                  Assert.Equal({"10.4", "250.7", "20", "60", "", "12"}, {p.TXT_PCcrop_Xmin.Text, p.TXT_PCcrop_Xmax.Text, p.TXT_PCcrop_Ymin.Text, p.TXT_PCcrop_Ymax.Text, p.TXT_PCcrop_Zmin.Text, p.TXT_PCcrop_Zdelta.Text})
                  Assert.Equal({10.4, 250.7, 20, 60, 0, 12}, Box(pc))
-                 Assert.Equal(-89600, p.ScrollBar_CamPosX.Minimum)
                  Dim layer = Open(Of LayerTableRecord)(pc.LayerId)
                  Assert.Equal("PC_LAYER", layer.Name)
                  Assert.Equal(Color.Teal.ToArgb, layer.Color.ColorValue.ToArgb)

@@ -22,7 +22,15 @@ Namespace Autodesk.AutoCAD.ApplicationServices
     End Class
 
     Public Class DocumentCollection
+        Private pActive As Document
         Public Property MdiActiveDocument As Document
+            Get
+                Return pActive
+            End Get
+            Friend Set(value As Document)
+                pActive = value
+            End Set
+        End Property
         ''' <summary>Opens a new, empty drawing and makes it the active one.</summary>
         Public Function Add(templateFileName As String) As Document
             MdiActiveDocument = New Document

@@ -108,10 +108,8 @@ Namespace Autodesk.AutoCAD.Geometry
     End Structure
 
     Public Class Plane
-        Public ReadOnly Property PointOnPlane As Point3d
         Public ReadOnly Property Normal As Vector3d
         Public Sub New(origin As Point3d, normal As Vector3d)
-            PointOnPlane = origin
             Me.Normal = normal
         End Sub
     End Class

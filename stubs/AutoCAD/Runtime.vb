@@ -16,10 +16,8 @@ Namespace Autodesk.AutoCAD.Runtime
     Public Class CommandMethodAttribute
         Inherits Attribute
         Public ReadOnly Property GlobalName As String
-        Public ReadOnly Property Flags As CommandFlags
         Public Sub New(globalName As String, flags As CommandFlags)
             Me.GlobalName = globalName
-            Me.Flags = flags
         End Sub
     End Class
 
