@@ -927,7 +927,7 @@ Partial Class UC_PointCloudControl
     Me.TXT_PointCloud_LayerName.Name = "TXT_PointCloud_LayerName"
     Me.TXT_PointCloud_LayerName.Size = New System.Drawing.Size(369, 20)
     Me.TXT_PointCloud_LayerName.TabIndex = 79
-    Me.TXT_PointCloud_LayerName.Text = "TORTERIO_PCT_Punktwolke" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+    Me.TXT_PointCloud_LayerName.Text = "TORTERIO_PCT_Punktwolke"
     Me.TT_Main.SetToolTip(Me.TXT_PointCloud_LayerName, "Layername für Punktwolken-Einfügung." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Wenn leer, dann wird der aktuelle Layer " & _
             "verwendet.")
     '

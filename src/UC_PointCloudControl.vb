@@ -86,10 +86,10 @@ Public Class UC_PointCloudControl
             ScrollBar_CropZMin.Minimum = CInt(pPCExtents.MinPoint.Z - PCFrameReserve) * ScrollbarAccuracy
             ScrollBar_CropZMin.Maximum = CInt(pPCExtents.MaxPoint.Z + PCFrameReserve) * ScrollbarAccuracy
 
-            ' The delta bar may go down to -2 units. Its maximum follows the cloud's top Z plus
+            ' The delta bar may go down to -2 units. Its maximum follows the cloud's height plus
             ' the reserve.
             ScrollBar_CropZDelta.Minimum = -Resolution2 * 2
-            ScrollBar_CropZDelta.Maximum = CInt(pPCExtents.MaxPoint.Z + PCFrameReserve) * ScrollbarAccuracy
+            ScrollBar_CropZDelta.Maximum = CInt(pPCExtents.MaxPoint.Z - pPCExtents.MinPoint.Z + PCFrameReserve) * ScrollbarAccuracy
 
             vSmallChange = 1
             If vSmallChange > 0 Then
@@ -226,15 +226,15 @@ Public Class UC_PointCloudControl
 
     ''' <summary>
     ''' The bar works in tenths of a degree over -3600..3600, that is ±360°. For example, π/2 rad
-    ''' gives 900. One wrap is applied so values just past a full turn still fit.
+    ''' gives 900. Whole turns are removed so any angle fits.
     ''' </summary>
     Private Sub setScrollbar_AngleValue(ByRef SB As HScrollBar, RotRad As Double)
         Dim vRot As Double = RotRad
 
         'Adjust to min/max of the scroll bar
         'vRot may be > 2PI 
-        If vRot < -2 * Math.PI Then vRot = vRot + 2 * Math.PI
-        If vRot > 2 * Math.PI Then vRot = vRot - 2 * Math.PI
+        If vRot < -2 * Math.PI Then vRot = vRot Mod (2 * Math.PI)
+        If vRot > 2 * Math.PI Then vRot = vRot Mod (2 * Math.PI)
 
         SB.Value = vRot / Math.PI * 180 * 10
         SB.Tag = RotRad
@@ -364,7 +364,7 @@ Public Class UC_PointCloudControl
             End If
         End If
 
-        If doUpdateCamera Then
+        If doUpdateCamera AndAlso TXT_CameraSelectedID.Tag IsNot Nothing Then
             Dim DocumentLock As DocumentLock = Nothing
             Dim vTrAct As Transaction = Nothing
             Try
@@ -414,8 +414,10 @@ Public Class UC_PointCloudControl
         Dim sADoc As Document = Core.Application.DocumentManager.MdiActiveDocument
         ' The insert below is only queued and runs after this handler returns. The first
         ' BlockReference appended to this database after that point is taken as the camera, and
-        ' the handler then removes itself.
+        ' the handler then removes itself. An insert that ends without one removes it as well.
         AddHandler sADoc.Database.ObjectAppended, AddressOf CameraBlock_Appended
+        AddHandler sADoc.CommandCancelled, AddressOf CameraBlock_InsertCommandEnded
+        AddHandler sADoc.CommandEnded, AddressOf CameraBlock_InsertCommandEnded
 
         'create layer & set as current
         createSetLayer(TXT_CameraLayername.Text, My.Settings.PC_CameraLayerColor, My.Settings.PC_CameraLayerLineWeight, True)
@@ -440,6 +442,15 @@ Public Class UC_PointCloudControl
 
         End If
 
+    End Sub
+
+    Private Sub CameraBlock_InsertCommandEnded(ByVal s As Object, ByVal e As Autodesk.AutoCAD.ApplicationServices.CommandEventArgs)
+        If e.GlobalCommandName.ToUpper = "INSERT" OrElse e.GlobalCommandName.ToUpper = "-INSERT" Then
+            Dim sADoc As Document = DirectCast(s, Document)
+            RemoveHandler sADoc.Database.ObjectAppended, AddressOf CameraBlock_Appended
+            RemoveHandler sADoc.CommandCancelled, AddressOf CameraBlock_InsertCommandEnded
+            RemoveHandler sADoc.CommandEnded, AddressOf CameraBlock_InsertCommandEnded
+        End If
     End Sub
 
     Private Sub CMD_CameraBlock_Select_Click(sender As Object, e As EventArgs) Handles CMD_CameraBlock_Select.Click
@@ -562,7 +573,7 @@ Public Class UC_PointCloudControl
 
     End Sub
 
-    Private Sub CamValue_ENTER_KeyUp(sender As Object, e As KeyEventArgs) Handles TXT_PCcrop_Zdelta.KeyUp, TXT_CamRot.KeyUp, TXT_CamPosZ.KeyUp, TXT_CamPosY.KeyUp, TXT_CamPosX.KeyUp, TXT_CamDist.KeyUp
+    Private Sub CamValue_ENTER_KeyUp(sender As Object, e As KeyEventArgs) Handles TXT_CamRot.KeyUp, TXT_CamPosZ.KeyUp, TXT_CamPosY.KeyUp, TXT_CamPosX.KeyUp, TXT_CamDist.KeyUp
         If e.KeyCode = Keys.Enter Then
             updateCameraView2(True, False, False)
         End If

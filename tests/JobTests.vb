@@ -174,6 +174,11 @@ Public Class JobTests
                  Dim cam = Open(Of BlockReference)(p.TXT_CameraSelectedID.Tag)
                  Assert.Equal({"TORTERIO_Camera", Hex(cam.Handle.Value), "CAM_LAYER"}, {cam.Name, p.TXT_CameraSelectedID.Text, cam.Layer})
                  Assert.Equal(New Point3d(60, 20, 1.5), Doc.Editor.GetCurrentView.Target)
+                 Answer("")
+                 p.CMD_CameraBlock_Insert.PerformClick()
+                 Idle()
+                 Block("1,1,0", 0)
+                 Assert.Equal(cam.ObjectId, p.TXT_CameraSelectedID.Tag)
              End Sub)
     End Sub
 

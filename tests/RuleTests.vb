@@ -19,11 +19,12 @@ Public Class RuleTests
     Public Sub CropBarRangesFollowTheExtentsRoundedToWholeUnits()
         OnUi(Sub()
                  Dim p = LoadPanel()
-                 InsertCloud(p, CloudFile("10.4 -3.6 1", "250.7 60 12"))
-                 Assert.Equal({8000, 253000, -6000, 62000, -1000, -2000, 14000},
+                 Dim pc = InsertCloud(p, CloudFile("10.4 -3.6 -5", "250.7 60 12"))
+                 Assert.Equal({8000, 253000, -6000, 62000, -7000, -2000, 19000},
                               {p.ScrollBar_CropXMin.Minimum, p.ScrollBar_CropXMax.Maximum, p.ScrollBar_CropYMin.Minimum, p.ScrollBar_CropYMax.Maximum,
                                p.ScrollBar_CropZMin.Minimum, p.ScrollBar_CropZDelta.Minimum, p.ScrollBar_CropZDelta.Maximum})
                  Assert.Equal({-89600, 350700}, {p.ScrollBar_CamPosX.Minimum, p.ScrollBar_CamPosX.Maximum})
+                 Assert.Equal({-5.0, 12}, Box(pc).Skip(4))
              End Sub)
     End Sub
 
@@ -44,21 +45,22 @@ Public Class RuleTests
                  Dim p = LoadPanel()
                  Dim br = Block("0,0,0", 0)
                  SelectCamera(p, br)
-                 PressEnter(p.TXT_CamRot, "400")
-                 Assert.Equal(400, p.ScrollBar_CamRot.Value)
-                 Assert.Equal(400 * Math.PI / 180, br.Rotation)
+                 PressEnter(p.TXT_CamRot, "800")
+                 Assert.Equal(800, p.ScrollBar_CamRot.Value)
+                 Assert.Equal(800 * Math.PI / 180, br.Rotation)
              End Sub)
     End Sub
 
     <Fact>
-    Public Sub CameraUpdateWithoutACameraReportsOnTheCommandLine()
+    Public Sub CameraUpdateWithoutACameraOnlySetsTheBars()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Answer("")
                  p.CMD_CameraBlock_Select.PerformClick()
                  Dim commands = CommandLine()
                  PressEnter(p.TXT_CamPosY, "5")
-                 Assert.Contains(vbLf & "Fehler bei Kamera-Update" & vbNewLine, commands.ToString)
+                 Assert.Equal(5000, p.ScrollBar_CamPosY.Value)
+                 Assert.Equal("", commands.ToString)
              End Sub)
     End Sub
 
@@ -96,13 +98,16 @@ Public Class RuleTests
     End Sub
 
     <Fact>
-    Public Sub PanelLoadSkipsASavedFileThatNoLongerExists()
+    Public Sub PanelLoadSkipsASavedFileThatNoLongerExistsAndAnEmptyLayerName()
         OnUi(Sub()
                  Settings.PC_FileName = "/nicht/da.rcp"
+                 Settings.PC_PointCloudLayerName = ""
                  Using f As New Form, p As New UC_PointCloudControl
                      f.Controls.Add(p)
                      f.Show()
                      Assert.Equal("", p.TXT_PointCloud_FullFileName.Text)
+                     Dim pc = InsertCloud(p, CloudFile("0 0 0"))
+                     Assert.Equal("TORTERIO_PCT_Punktwolke", Open(Of LayerTableRecord)(pc.LayerId).Name)
                  End Using
              End Sub)
     End Sub
