@@ -40,6 +40,12 @@ Public Class JobTests
                      f.Show()
                      Assert.Equal({file, "Kamera.dwg", "PC_SAVED", "CAM_SAVED"}, {p.TXT_PointCloud_FullFileName.Text, p.TXT_CameraBlockName.Text, p.TXT_PointCloud_LayerName.Text, p.TXT_CameraLayername.Text})
                  End Using
+                 Settings.Reset()
+                 Using f As New Form, p As New UC_PointCloudControl
+                     f.Controls.Add(p)
+                     f.Show()
+                     Assert.Equal({"Symbols\TelreNia\TORTERIO_Camera.dwg", "TORTERIO_PCT_Punktwolke"}, {p.TXT_CameraBlockName.Text, p.TXT_PointCloud_LayerName.Text})
+                 End Using
              End Sub)
     End Sub
 

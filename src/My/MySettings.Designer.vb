@@ -58,7 +58,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("TORTERIO_PCT_Punktwolke"&Global.Microsoft.VisualBasic.ChrW(13)&Global.Microsoft.VisualBasic.ChrW(10))>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Symbols\TelreNia\TORTERIO_Camera.dwg")>  _
         Public Property PC_CameraFilename() As String
             Get
                 Return CType(Me("PC_CameraFilename"),String)
@@ -70,7 +70,7 @@ Namespace My
         
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("TXT_PointCloud_LayerName")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("TORTERIO_PCT_Punktwolke")>  _
         Public Property PC_PointCloudLayerName() As String
             Get
                 Return CType(Me("PC_PointCloudLayerName"),String)
