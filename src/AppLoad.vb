@@ -91,7 +91,6 @@ Public Class AppLoad
             'Add cropping boundary to point cloud
             'Erste Begrenzung in X Richtung
             'Cropbox plane must be coincident with the cloud
-            Dim bXMin As Boolean = True
             ' Corners are built in world coordinates and mapped by the inverse ECS into the
             ' cloud's own system. The strip runs from XMin to XMax and reaches 1,000,000 units
             ' past the cloud's Y extents, so only X is limited. For example, Y extents of
@@ -112,12 +111,11 @@ Public Class AppLoad
             XAxisCropPoints.CropType = PointCloudCropType.Rectangular
             XAxisCropPoints.Inside = True
             XAxisCropPoints.Inverted = False
-            Dim cc As Integer = PCObj.addCroppingBoundary(XAxisCropPoints)
+            PCObj.addCroppingBoundary(XAxisCropPoints)
 
             'Add cropping boundary to point cloud
             'Zweite Begrenzung in Y Richtung
             'Cropbox plane must be coincident with the cloud
-            Dim bYMin As Boolean = True
             ' This is the same strip for Y. X is padded by 1,000,000 on each side, so only
             ' YMin..YMax restricts.
             Dim BoundP10 As Point3d = New Point3d(ExtentsPC.MinPoint.X - 1000000, YMin, 0).TransformBy(oMatrix)
@@ -136,10 +134,9 @@ Public Class AppLoad
             YAxisCropPoints.CropType = PointCloudCropType.Rectangular
             YAxisCropPoints.Inside = True
             YAxisCropPoints.Inverted = False
-            Dim cc2 As Integer = PCObj.addCroppingBoundary(YAxisCropPoints)
+            PCObj.addCroppingBoundary(YAxisCropPoints)
 
 
-            Dim bZMin As Boolean = True
             ' This rectangle lies in the XZ plane, with Y at 0 and the normal along Y. It
             ' spans ZMin..ZMax with X padded, so it limits height.
             Dim BoundP20 As Point3d = New Point3d(ExtentsPC.MinPoint.X - 1000000, 0, ZMin).TransformBy(oMatrix)
@@ -158,7 +155,7 @@ Public Class AppLoad
             ZAxisCropPoints.CropType = PointCloudCropType.Polygonal
             ZAxisCropPoints.Inside = True
             ZAxisCropPoints.Inverted = False
-            Dim cc3 As Integer = PCObj.addCroppingBoundary(ZAxisCropPoints)
+            PCObj.addCroppingBoundary(ZAxisCropPoints)
 
             ' The boundaries are only applied to the display once ShowCropped is set.
             PCObj.ShowCropped = True
