@@ -129,7 +129,6 @@ Public Class UC_PointCloudControl
         vString = My.Settings.PC_CameraLayerName
         If Not String.IsNullOrWhiteSpace(vString) Then TXT_CameraLayername.Text = vString
 
-        Dim sADoc As Document = Core.Application.DocumentManager.MdiActiveDocument
         pIsInitializing = False ' Open UC event handling 
 
     End Sub
@@ -428,8 +427,6 @@ Public Class UC_PointCloudControl
 
     Private Sub CameraBlock_Appended(ByVal sender As Object, ByVal e As ObjectEventArgs)
 
-        Dim db As Database = sender
-
         If TypeOf (e.DBObject) Is BlockReference Then
             Debug.Print("")
             Dim br As BlockReference = e.DBObject
@@ -507,8 +504,7 @@ Public Class UC_PointCloudControl
             Dim vTrAct As Transaction = Nothing
             Try
                 vTrAct = db.TransactionManager.StartTransaction()
-                Dim ObjIDtmp As ObjectId = pCamBlRefID_EventSet
-                Dim BlRef As BlockReference = vTrAct.GetObject(ObjIDtmp, OpenMode.ForRead)
+                Dim BlRef As BlockReference = vTrAct.GetObject(pCamBlRefID_EventSet, OpenMode.ForRead)
 
                 RemoveHandler BlRef.Modified, AddressOf CamBlRefModified
             Catch ex As Exception
@@ -731,7 +727,6 @@ Public Class UC_PointCloudControl
     End Sub
 
     Private Sub setPointCloudValues(ByRef PntClds As List(Of PointCloudEx))
-        Dim retString As String = ""
         Dim allextents As Extents3d = New Extents3d
         Dim AllExtentsInvalid As Boolean = True
         Dim pointCloudHandles As List(Of Handle) = New List(Of Handle)
@@ -813,14 +808,12 @@ Public Class UC_PointCloudControl
             ' still returns True.
             If PCObjectIDs IsNot Nothing AndAlso PCObjectIDs.Count > 0 AndAlso sADoc IsNot Nothing AndAlso sADoc.Database IsNot Nothing Then
 
-                Dim vobjID As ObjectId
                 Dim DocumentLock As DocumentLock = Nothing
                 Dim Tr As Transaction = Nothing
                 Try
                     DocumentLock = sADoc.LockDocument()
                     Tr = sADoc.Database.TransactionManager.StartTransaction
-                    For Each pcObjectIDX In PCObjectIDs
-                        vobjID = pcObjectIDX
+                    For Each vobjID As ObjectId In PCObjectIDs
                         If vobjID.IsValid AndAlso Not vobjID.IsErased Then
 
                             Dim vPC As PointCloudEx = Tr.GetObject(vobjID, OpenMode.ForWrite)
