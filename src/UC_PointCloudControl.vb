@@ -200,26 +200,26 @@ Public Class UC_PointCloudControl
         ' Bar values are thousandths of a drawing unit, rounded to an Integer. For example,
         ' 12.3456 becomes 12346. Coordinates beyond about ±2,147,000 units do not fit in an
         ' Integer.
-        Dim vDbl As Integer = Value * ScrollbarAccuracy
+        Dim vBarValue As Integer = Value * ScrollbarAccuracy
         ' With holdLimits False, the range is widened to take the value and Tag keeps the exact
         ' input. With holdLimits True, the value is clamped and Tag holds the rounded, clamped
         ' result, for example 12.346. Value must stay within Minimum..Maximum or the ScrollBar
         ' throws.
         If Not holdLimits Then
             'Adjust limits
-            If vDbl < SB.Minimum Then
-                SB.Minimum = vDbl
+            If vBarValue < SB.Minimum Then
+                SB.Minimum = vBarValue
             End If
-            If vDbl > SB.Maximum Then
-                SB.Maximum = vDbl
+            If vBarValue > SB.Maximum Then
+                SB.Maximum = vBarValue
             End If
-            SB.Value = vDbl
+            SB.Value = vBarValue
             SB.Tag = Value
         Else
-            If vDbl < SB.Minimum Then vDbl = SB.Minimum
-            If vDbl > SB.Maximum Then vDbl = SB.Maximum
-            SB.Value = vDbl
-            SB.Tag = vDbl / ScrollbarAccuracy
+            If vBarValue < SB.Minimum Then vBarValue = SB.Minimum
+            If vBarValue > SB.Maximum Then vBarValue = SB.Maximum
+            SB.Value = vBarValue
+            SB.Tag = vBarValue / ScrollbarAccuracy
         End If
     End Sub
 
