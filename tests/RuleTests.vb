@@ -1,4 +1,4 @@
-' The rules, branches and error paths the jobs rest on, related cases grouped.
+' The rules, branches and error paths the features rest on, related cases grouped.
 Imports System.Text.RegularExpressions
 
 Public Class RuleTests

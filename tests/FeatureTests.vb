@@ -1,11 +1,11 @@
-' One short test a job of shared/JOBS.md, behind the licence check: a drawing open in the
+' One short test a feature of the plug-in, behind the licence check: a drawing open in the
 ' AutoCAD stand-in, TelreNiaLoad as AutoCAD runs it, the panel driven as a user does.
 Imports Autodesk.AutoCAD.Windows
 
-Public Class JobTests
+Public Class FeatureTests
 
     <Fact>
-    Public Sub Job01_LoadIsRefusedWithTheLicenceMessage()
+    Public Sub LoadIsRefusedWithTheLicenceMessage()
         OnUi(Sub()
                  Dim ex = Record.Exception(Sub() Call New AppLoad.ExtensionApp().Initialize())
                  Assert.Equal("Fehler bei Registrierung der TORTERIOGpsImage-Lizenz", ex.Message)
@@ -14,7 +14,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job02_TelreNiaLoadShowsOnePaletteSetAndReusesIt()
+    Public Sub TelreNiaLoadShowsOnePaletteSetAndReusesIt()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Dim palette = Application.OpenForms.OfType(Of PaletteSet).Single
@@ -26,7 +26,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job03_PanelLoadRestoresTheSavedSettings()
+    Public Sub PanelLoadRestoresTheSavedSettings()
         OnUi(Sub()
                  Dim file = CloudFile("0 0 0")
                  Settings.PC_FileName = file
@@ -50,7 +50,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job04_LayerNamesAreSavedUnlessDisallowed()
+    Public Sub LayerNamesAreSavedUnlessDisallowed()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  p.TXT_PointCloud_LayerName.Text = "PC_OK"
@@ -62,7 +62,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job05_BrowseShowsAndSavesTheChosenFile()
+    Public Sub BrowseShowsAndSavesTheChosenFile()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  FileToChoose = CloudFile("0 0 0")
@@ -73,7 +73,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job06_InsertAttachesTheCloudOnItsLayerAndCropsIt()
+    Public Sub InsertAttachesTheCloudOnItsLayerAndCropsIt()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  p.TXT_PointCloud_LayerName.Text = "PC_LAYER"
@@ -93,7 +93,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job07_SelectShowsTheHandlesAndCropsToTheUnion()
+    Public Sub SelectShowsTheHandlesAndCropsToTheUnion()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Dim a = InsertCloud(p, CloudFile("0 0 0", "10 10 1"))
@@ -107,7 +107,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job08_CropFromTheTextBoxes()
+    Public Sub CropFromTheTextBoxes()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Dim pc = InsertCloud(p, CloudFile("0 0 0", "100 50 10"))
@@ -122,7 +122,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job09_CropFromTheScrollBars()
+    Public Sub CropFromTheScrollBars()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Dim pc = InsertCloud(p, CloudFile("0 0 0", "100 50 10"))
@@ -135,7 +135,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job10_PointCloudCropMapsTheBoxIntoTheCloud()
+    Public Sub PointCloudCropMapsTheBoxIntoTheCloud()
         OnUi(Sub()
                  Dim id = PointCloudEx.AttachPointCloud(CloudFile("0 0 0", "10 10 10"), New Point3d(100, 200, 5), 1, 0, Doc.Database)
                  Dim pc = Open(Of PointCloudEx)(id)
@@ -147,7 +147,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job11_ZoomExtentsCentresTheViewOnTheCloud()
+    Public Sub ZoomExtentsCentresTheViewOnTheCloud()
         OnUi(Sub()
                  Dim id = PointCloudEx.AttachPointCloud(CloudFile("-10 -5 0", "10 5 3"), New Point3d(100, 200, 5), 1, 0, Doc.Database)
                  Dim pc = Open(Of PointCloudEx)(id)
@@ -162,7 +162,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job12_CameraInsertMakesTheBlockTheCamera()
+    Public Sub CameraInsertMakesTheBlockTheCamera()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  p.TXT_CameraLayername.Text = "CAM_LAYER"
@@ -189,7 +189,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job13_CameraSelectShowsTheBlockAndACancelLeavesNoCamera()
+    Public Sub CameraSelectShowsTheBlockAndACancelLeavesNoCamera()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  SelectCamera(p, Block("3,4,5", 90))
@@ -203,7 +203,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job14_CameraFromTheTextBoxesMovesTheBlockAndTheView()
+    Public Sub CameraFromTheTextBoxesMovesTheBlockAndTheView()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Dim br = Block("0,0,0", 0)
@@ -221,7 +221,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job15_CameraFromTheScrollBars()
+    Public Sub CameraFromTheScrollBars()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Dim br = Block("0,0,0", 0)
@@ -235,7 +235,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job16_CameraBoxesFollowTheBlockAtTheNextIdle()
+    Public Sub CameraBoxesFollowTheBlockAtTheNextIdle()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Dim br = Block("0,0,0", 0)
@@ -254,7 +254,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job17_NumberBoxesAcceptDigitsOneMinusAndOnePoint()
+    Public Sub NumberBoxesAcceptDigitsOneMinusAndOnePoint()
         OnUi(Sub()
                  Dim box = LoadPanel().TXT_PCcrop_Xmin
                  box.Text = ""
@@ -266,7 +266,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job18_SetElevationFromAPickedPoint()
+    Public Sub SetElevationFromAPickedPoint()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Core.Application.SetSystemVariable("OSMODE", 33)
@@ -279,7 +279,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job19_DrawPolylineSendsLayerLineweightAndPline()
+    Public Sub DrawPolylineSendsLayerLineweightAndPline()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  p.TXT_PCDrawFunctions_PolylineLayer.Text = "KANTE "
@@ -291,7 +291,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub Job20_DrawBlockInsertsTheSymbolAndResetsTheAttributePrompts()
+    Public Sub DrawBlockInsertsTheSymbolAndResetsTheAttributePrompts()
         OnUi(Sub()
                  Dim p = LoadPanel()
                  Dim symbol As BlockReference = Nothing
