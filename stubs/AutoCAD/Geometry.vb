@@ -34,9 +34,6 @@ Namespace Autodesk.AutoCAD.Geometry
         Public Shared Operator +(p As Point3d, v As Vector3d) As Point3d
             Return New Point3d(p.X + v.X, p.Y + v.Y, p.Z + v.Z)
         End Operator
-        Public Overrides Function ToString() As String
-            Return $"({X},{Y},{Z})"
-        End Function
         Public Function GetVectorTo(p As Point3d) As Vector3d
             Return New Vector3d(p.X - X, p.Y - Y, p.Z - Z)
         End Function
